@@ -6,7 +6,7 @@ Imports DRADEVIO.bt.psa.v2.Plugin.InterfaceDefine.CEnumDefine
 Imports DRADEVIO.bt.psa.v2.Plugin.InterfaceDefine.DeviceManagement
 Imports DRADEVIO.bt.psa.v2.Plugin.R2PPh20Plugin.Library.CFormUtility
 Imports DRADEVIO.bt.psa.v2.Plugin.R2PPh20Plugin.Library.CResource
-Imports DRADEVIO.bt.psa.v2.Plugin.R2PPh20Plugin.Utility.CDeviceBasicInfo
+Imports DRADEVIO.bt.psa.v2.Plugin.R2PPh20Plugin.Utility.CProgramKey
 Imports DRADEVIO.bt.psa.v2.DataObject.Device.AdminInfo.Status.CScannerStatus
 Imports DRADEVIO.bt.psa.v2.DataObject.Device.AdminInfo.Status.CPrinterStatus
 Imports DRADEVIO.bt.psa.v2.Plugin.R2PPh20Plugin.GUI.MdiChild
