@@ -11,7 +11,7 @@ Public Class UCtlCheckList
     ''' <summary>Raised when the user ticks or unticks an item, not while the list is being updated.</summary>
     Public Event DataChanged(ByVal sender As Object, ByVal e As EventArgs)
 
-    Private WithEvents lstItems As New ListView
+    Friend WithEvents lstItems As New ListView
     Private myUpdating As Boolean
 
     Public Sub New()
