@@ -56,7 +56,7 @@ Public Class CParameterInfo
     Private Function CreateItemValueColumns() As CListView.CListColumnCollection
         Dim result As New CListView.CListColumnCollection
         result.Add(New CListView.CListColumn(0, CResource.GetResource("ListColumn_Item", "", ""), 200, HorizontalAlignment.Left, True))
-        result.Add(New CListView.CListColumn(1, CResource.GetResource("ListColumn_Value", "", ""), 280, HorizontalAlignment.Left, True))
+        result.Add(New CListView.CListColumn(1, CResource.GetResource("ListColumn_Value", "", ""), 270, HorizontalAlignment.Left, True))
         Return result
     End Function
 

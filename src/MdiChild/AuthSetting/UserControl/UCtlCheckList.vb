@@ -24,7 +24,7 @@ Public Class UCtlCheckList
         CFormUtility.SetListViewStyle(lstItems, Nothing, Nothing, True)
         lstItems.HeaderStyle = ColumnHeaderStyle.None
         lstItems.Columns.Clear()
-        lstItems.Columns.Add("", lstItems.ClientSize.Width - SystemInformation.VerticalScrollBarWidth)
+        lstItems.Columns.Add("", -2)
     End Sub
 
     Public Sub BeginUpdate()
