@@ -168,7 +168,9 @@ Public Class CounterLimitTests
 
             ctl.chkEdit_Acs.Checked = True
             Assert.IsTrue(ctl.ControlTotalSetting.Enabled)
-            objUser.ColorPrint.IsLimitOn = True
+            ctl.GetData(objUser, blnClear, objLimits)
+            Assert.AreEqual(CheckState.Indeterminate, objLimits.ColorLimit.CheckState)
+            Assert.IsTrue(objUser.ColorPrint.IsLimitOn And objLimits.ExecuteLimitSetting)
             ctl.CheckIndeterminate(objUser)
             Assert.IsFalse(objUser.ColorPrint.IsLimitOn)
         End Using
