@@ -204,4 +204,21 @@ Public Class CounterLimitTests
         objBox.Move(blnEdit, strEdit, blnSecond, strSecond)
         Assert.AreEqual("True:0", blnSecond & ":" & strSecond)
     End Sub
+
+    <Test> Public Sub LimitBox_DifferingTextsAreKeptUnlessEdited()
+        Dim objBox As New CLimitBox
+        Dim blnEdit As Boolean = True, strEdit As String = "100"
+        objBox.Compare(blnEdit, strEdit, True, "100")
+        objBox.Compare(blnEdit, strEdit, True, "200")
+        Assert.AreEqual({"Unchecked", "0", "False"}, {objBox.CheckState.ToString(), strEdit, objBox.Equals.ToString()})
+
+        Dim blnFirst As Boolean = False, strFirst As String = "100", blnSecond As Boolean = False, strSecond As String = "200"
+        objBox.Move(blnEdit, strEdit, blnFirst, strFirst)
+        objBox.Move(blnEdit, strEdit, blnSecond, strSecond)
+        Assert.AreEqual({"True:100", "True:200"}, {blnFirst & ":" & strFirst, blnSecond & ":" & strSecond})
+
+        strEdit = "300"
+        objBox.Move(blnEdit, strEdit, blnSecond, strSecond)
+        Assert.AreEqual("True:300", blnSecond & ":" & strSecond)
+    End Sub
 End Class

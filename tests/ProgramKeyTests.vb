@@ -107,11 +107,11 @@ Public Class ProgramKeyTests
         Assert.IsFalse(Helper.IsFoundLinkAbbrData(objKeys, "7"))
     End Sub
 
-    <Test> Public Sub IsFoundLinkAbbrData_IsFalseAfterANonNumericNumber()
+    <Test> Public Sub IsFoundLinkAbbrData_SkipsKeysWithoutANumber()
         Dim objBroken = Key("1", "Abbr"), objMatch = Key("2", "Abbr")
         objBroken.SendConfiguration.AddressInfo.AbbrNo = "abc"
         objMatch.SendConfiguration.AddressInfo.AbbrNo = "7"
-        Assert.IsFalse(Helper.IsFoundLinkAbbrData(Collection(objBroken, objMatch), "7"))
+        Assert.IsTrue(Helper.IsFoundLinkAbbrData(Collection(objBroken, objMatch), "7"))
         Assert.IsFalse(Helper.IsFoundLinkAbbrData(Collection(objMatch), "x"))
     End Sub
 

@@ -57,11 +57,13 @@ Public Class CLimitBox
     ''' </summary>
     Public Sub Move(ByRef blnEdit As Boolean, ByRef strEdit As String, ByRef blnList As Boolean, ByRef strList As String)
 
-        ' Only the switch state gates this copy. When it is not Indeterminate, both the switch and
-        ' the text are written, and the text's Equals flag is not consulted.
+        ' An Indeterminate switch keeps each entry's values. Otherwise the switch is written, and
+        ' the text too unless the entries' texts differed and the placeholder "0" was left unedited.
         If myCheckBox.CheckState <> CheckState.Indeterminate Then
             blnList = blnEdit
-            strList = strEdit
+            If myTextBox.Equals OrElse strEdit <> "0" Then
+                strList = strEdit
+            End If
         End If
 
     End Sub

@@ -254,10 +254,9 @@ Namespace Global.DRADEVIO.bt.psa.v2.Plugin.R2PPh20Plugin.Utility
             Dim enmEditFlagBackup As CEnumDefine.EEditFlag
             For Each objProgramKey In objProgramKeyCollection
                 With objProgramKey
-                    If .WhatIsMySendMode = CEnumDefine.SendModeType.Abbr Then
+                    If .WhatIsMySendMode = CEnumDefine.SendModeType.Abbr AndAlso IsNumeric(.SendConfiguration.AddressInfo.AbbrNo) Then
                         ' Both numbers go through CInt, so "007" matches "7". A key in Abbr mode
-                        ' whose AbbrNo is blank or not numeric throws here and stops the loop,
-                        ' leaving keys already passed cleared.
+                        ' whose AbbrNo is blank or not numeric is skipped.
                         If CInt(.SendConfiguration.AddressInfo.AbbrNo) = CInt(strAbbrNo) Then
                             ' The flag is saved before SetDefault(False) so the new flag is chosen
                             ' from the value the key had before it was cleared. Nomal becomes Add
@@ -286,9 +285,8 @@ Namespace Global.DRADEVIO.bt.psa.v2.Plugin.R2PPh20Plugin.Utility
         ''' <returns></returns>
         ''' <remarks></remarks>
         Public Shared Function IsFoundLinkAbbrData(ByVal objProgramKeyCollection As CProgramKeyCollection, ByVal strAbbrNo As String) As Boolean
-            ' Returns False when the number is not numeric or no key matches. An exception raised
-            ' while scanning, such as CInt on a non-numeric AbbrNo, is caught and discarded. A
-            ' match leaves the loop at once, so the result after an exception is False.
+            ' Returns False when the number is not numeric or no key matches. An Abbr key whose
+            ' AbbrNo is blank or not numeric is skipped. A match leaves the loop at once.
             Dim blnResult As Boolean = False
             Try
                 If Not IsNumeric(strAbbrNo) Then
@@ -298,7 +296,7 @@ Namespace Global.DRADEVIO.bt.psa.v2.Plugin.R2PPh20Plugin.Utility
                 Dim objProgramKey As Address.CProgramKey
                 For Each objProgramKey In objProgramKeyCollection
                     With objProgramKey
-                        If .WhatIsMySendMode = CEnumDefine.SendModeType.Abbr Then
+                        If .WhatIsMySendMode = CEnumDefine.SendModeType.Abbr AndAlso IsNumeric(.SendConfiguration.AddressInfo.AbbrNo) Then
                             If CInt(.SendConfiguration.AddressInfo.AbbrNo) = CInt(strAbbrNo) Then
                                 blnResult = True
                                 GoTo EndMethod
@@ -334,10 +332,9 @@ EndMethod:
             Dim enmEditFlagBackup As CEnumDefine.EEditFlag
             For Each objProgramKey In objProgramKeyCollection
                 With objProgramKey
-                    If .WhatIsMySendMode = CEnumDefine.SendModeType.GroupAbbr Then
-                        ' Same rule as for Abbr: the numbers are compared as integers, and a blank
-                        ' or non-numeric GroupAbbrNo on a GroupAbbr key throws and stops the loop
-                        ' part way.
+                    If .WhatIsMySendMode = CEnumDefine.SendModeType.GroupAbbr AndAlso IsNumeric(.SendConfiguration.AddressInfo.GroupAbbrNo) Then
+                        ' Same rule as for Abbr: the numbers are compared as integers, and a GroupAbbr
+                        ' key with a blank or non-numeric GroupAbbrNo is skipped.
                         If CInt(.SendConfiguration.AddressInfo.GroupAbbrNo) = CInt(strGroupAbbrNo) Then
                             enmEditFlagBackup = .EditFlag
                             .SetDefault(False)
@@ -364,7 +361,7 @@ EndMethod:
         ''' <remarks></remarks>
         Public Shared Function IsFoundLinkGroupAbbrData(ByVal objProgramKeyCollection As CProgramKeyCollection, ByVal strGroupAbbrNo As String) As Boolean
             ' Same contract as IsFoundLinkAbbrData, applied to GroupAbbr keys. A non-numeric
-            ' number, no match or an exception during the scan all give False.
+            ' number or no match gives False; a key without a numeric GroupAbbrNo is skipped.
             Dim blnResult As Boolean = False
             Try
                 If Not IsNumeric(strGroupAbbrNo) Then
@@ -374,7 +371,7 @@ EndMethod:
                 Dim objProgramKey As Address.CProgramKey
                 For Each objProgramKey In objProgramKeyCollection
                     With objProgramKey
-                        If .WhatIsMySendMode = CEnumDefine.SendModeType.GroupAbbr Then
+                        If .WhatIsMySendMode = CEnumDefine.SendModeType.GroupAbbr AndAlso IsNumeric(.SendConfiguration.AddressInfo.GroupAbbrNo) Then
                             If CInt(.SendConfiguration.AddressInfo.GroupAbbrNo) = CInt(strGroupAbbrNo) Then
                                 blnResult = True
                                 GoTo EndMethod
