@@ -80,7 +80,7 @@ Namespace Global.DRADEVIO.bt.psa.v2.Plugin.R2PPh20Plugin.Utility
                             Validater.ErrorItem_ABBR = Fixed.ABBR.SendConfiguration_AddressInfo_SendMode
                             Validater.ErrorStatus = Fixed.ERR_STATUS.FormatPattern
                             ' The resource key name is stored, not the message text.
-                            strErrorResource = CType("Error_NoneSendMode", String)
+                            strErrorResource = "Error_NoneSendMode"
                         End If
                     End If
             End Select
