@@ -86,9 +86,8 @@ Partial Public Class MfpDeviceInfo
         currentRecord = lstDeviceBasicInfo.Items.Add(GetResource("Message_DeviceAddress", "", ""))
         currentRecord.SubItems.Add(m_DeviceManagementInfo.HostAddress)
 
-        Dim deviceManagementInfo As CDeviceManagementInfo = m_DeviceManagementInfo
         Dim config As CLoadConfig
-        With deviceManagementInfo
+        With m_DeviceManagementInfo
             ' Access rows follow the order of LoadConfigList. Only Address and Auth entries with
             ' DoLoad set add a row; other function kinds are skipped.
             For i As Integer = 0 To .LoadConfigList.Count - 1
